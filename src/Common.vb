@@ -248,7 +248,7 @@ ErrHand:
 180:            If Not sSubKeys Is Nothing Then
 190:                For i = 0 To UBound(sSubKeys)
 200:                    .Items.Add(sSubKeys(i))
-210:                    If sSubKeys(i) = sCurrentProfile Then
+210:                    If StrComp(sSubKeys(i), sCurrentProfile, CompareMethod.Text) = 0 Then
 220:                        bSettingProfile = True
 230:                        .SelectedIndex = .Items.Count - 1
 240:                        bSettingProfile = False

@@ -10,12 +10,12 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Profiles are reloaded only when the combo box text differs from WorkingProfile.ProfileName.
+    ''' Profiles are reloaded at first open and when the combo box text differs from WorkingProfile.ProfileName.
     ''' </summary>
     Public Sub LoadFormValues()
         Dim sTemp As String
 
-        If WorkingProfile.ProfileName <> cbProfile.Text Then
+        If WorkingProfile.ProfileName Is Nothing OrElse WorkingProfile.ProfileName <> cbProfile.Text Then
             LoadProfiles(Me)
         End If
 
@@ -357,7 +357,7 @@ vbErrorHandler:
 
     End Function
 
-    Private Sub lstView_Click()
+    Private Sub lstView_Click() Handles lstView.Click
         btnDelete.Enabled = True
     End Sub
 

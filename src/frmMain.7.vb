@@ -123,7 +123,7 @@ errHandler:
 	''' <summary>
 	''' Total slack tracing is offered only for backward traces, and only while Append is unchecked.
 	''' </summary>
-	Private Sub optTraceBackward_Click()
+	Private Sub optTraceBackward_Click() Handles rbtnTraceBackward.CheckedChanged
 		Me.btnTraceOneWay.Text = "Trace Back"
 		Me.lblDirection.Text = "Trace Backward"
 		Me.lblCount.Text = Me.lstView.Items.Count & " items to " & Me.lblDirection.Text
@@ -135,7 +135,7 @@ errHandler:
 	''' <summary>
 	''' A forward trace always turns off the total slack option.
 	''' </summary>
-	Private Sub optTraceForward_Click()
+	Private Sub optTraceForward_Click() Handles rbtnTraceForward.CheckedChanged
 		Me.btnTraceOneWay.Text = "Trace Forward"
 		Me.lblDirection.Text = "Trace Forward"
 		Me.lblCount.Text = Me.lstView.Items.Count & " items to " & Me.lblDirection.Text
@@ -144,7 +144,7 @@ errHandler:
 	''' <summary>
 	''' Drops the form's reference to the Project application when the form closes.
 	''' </summary>
-	Private Sub Form_UnLoad(ByVal Cancel As Integer)
+	Private Sub Form_UnLoad() Handles Me.FormClosed
 		If Not objProject Is Nothing Then
 			objProject = Nothing
 		End If
