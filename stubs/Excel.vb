@@ -70,7 +70,13 @@ Namespace Excel
                 Dim row = sheet.CreateRow(r.Key - 1)
                 For Each c In r.Value
                     Dim cell = row.CreateCell(c.Key - 1)
-                    If IsNumeric(c.Value) AndAlso Not TypeOf c.Value Is String Then cell.SetCellValue(CDbl(c.Value)) Else cell.SetCellValue(CStr(c.Value))
+                    If TypeOf c.Value Is Boolean Then
+                        cell.SetCellValue(CBool(c.Value))
+                    ElseIf IsNumeric(c.Value) AndAlso Not TypeOf c.Value Is String Then
+                        cell.SetCellValue(CDbl(c.Value))
+                    Else
+                        cell.SetCellValue(CStr(c.Value))
+                    End If
                 Next
             Next
             If App.ActiveWindow.FreezePanes Then sheet.CreateFreezePane(0, 1)

@@ -11,9 +11,11 @@ Friend Module Helpers
     Private WithEvents DialogTimer As New Timer With {.Interval = 30, .Enabled = True}
     Friend ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "nt2020-tests")
 
+    Private ReadOnly Handling As New HashSet(Of Form)
+
     Private Sub DialogTimer_Tick(sender As Object, e As EventArgs) Handles DialogTimer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If Not f.Visible Then Continue For
+            If Not f.Visible OrElse Handling.Contains(f) Then Continue For
             If TypeOf f Is frmMessage Then
                 Shown.Add(CType(f, frmMessage).lblInfo.Text) : f.Close()
             ElseIf TypeOf f Is frmError Then
@@ -22,9 +24,9 @@ Friend Module Helpers
                 If OnDialog IsNot Nothing Then OnDialog(f)
                 f.Close()
             ElseIf TypeOf f Is frmSettings OrElse TypeOf f Is frmAbout Then
-                DialogTimer.Enabled = False
+                Handling.Add(f)
                 If OnDialog IsNot Nothing Then OnDialog(f)
-                DialogTimer.Enabled = True
+                Handling.Remove(f)
                 f.Close()
             End If
         Next
@@ -68,7 +70,8 @@ Friend Module Helpers
     End Function
 
     Friend Sub Activate(f As Form)
-        f.Activate()
+        ' Without a window manager under Xvfb the form gets no activation message: raise it as one would.
+        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
         Application.DoEvents()
     End Sub
 
