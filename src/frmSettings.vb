@@ -76,7 +76,7 @@ L0:
     Private Sub btnDelete_Click(sender As System.Object, e As System.EventArgs) Handles btnDelete.Click
 10:     On Error GoTo L0
 20:     DeleteRegProfile(cbProfile.Text)
-30:     If cbProfile.Text = WorkingProfile.ProfileName Then WorkingProfile.ProfileName = "Default Profile"
+30:     If StrComp(cbProfile.Text, WorkingProfile.ProfileName, CompareMethod.Text) = 0 Then WorkingProfile.ProfileName = "Default Profile"
 40:     LoadProfiles(Me)
 50:     ShowValues()
 60:     Exit Sub
