@@ -83,3 +83,14 @@ Friend Module Helpers
         Return f.lstView.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & ":" & i.SubItems(1).Text).ToArray()
     End Function
 End Module
+
+''' <summary>Closes the main form a test opened and forgets its dialog action.</summary>
+<Apartment(Threading.ApartmentState.STA)>
+Public MustInherit Class MainFormFixture
+    <TearDown>
+    Public Sub CloseMain()
+        If oMainForm IsNot Nothing AndAlso Not oMainForm.IsDisposed Then oMainForm.Close()
+        oMainForm = Nothing
+        OnDialog = Nothing
+    End Sub
+End Class

@@ -4,13 +4,8 @@ Imports MSProject = Microsoft.Office.Interop.MSProject
 
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class JobTests
+    Inherits MainFormFixture
 
-    <TearDown>
-    Public Sub CloseMain()
-        If oMainForm IsNot Nothing AndAlso Not oMainForm.IsDisposed Then oMainForm.Close()
-        oMainForm = Nothing
-        OnDialog = Nothing
-    End Sub
 
     <Test>
     Public Sub Start_StopsWithoutProjectAndBehindTheRefusedLicence()
@@ -41,13 +36,8 @@ End Class
 
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class TraceJobTests
+    Inherits MainFormFixture
 
-    <TearDown>
-    Public Sub CloseMain()
-        If oMainForm IsNot Nothing AndAlso Not oMainForm.IsDisposed Then oMainForm.Close()
-        oMainForm = Nothing
-        OnDialog = Nothing
-    End Sub
 
     Private Shared Sub AddRow(f As frmMain, id As String, code As String)
         f.txtID.Text = id

@@ -5,13 +5,8 @@ Imports NPOI.HSSF.UserModel
 
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class MenuTests
+    Inherits MainFormFixture
 
-    <TearDown>
-    Public Sub CloseMain()
-        If oMainForm IsNot Nothing AndAlso Not oMainForm.IsDisposed Then oMainForm.Close()
-        oMainForm = Nothing
-        OnDialog = Nothing
-    End Sub
 
     Private Shared Function ReadReport() As String()
         Using s = File.OpenRead(Path.Combine(Folder, "Plan Redundant-links.xls"))

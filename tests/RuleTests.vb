@@ -4,12 +4,8 @@ Imports MSProject = Microsoft.Office.Interop.MSProject
 
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class RuleTests
+    Inherits MainFormFixture
 
-    <TearDown>
-    Public Sub CloseMain()
-        If oMainForm IsNot Nothing AndAlso Not oMainForm.IsDisposed Then oMainForm.Close()
-        oMainForm = Nothing
-    End Sub
 
     <Test>
     Public Sub CheckCR_FindsImpliedLinksOnlyAndLeavesLinksAsTheyWere()
