@@ -75,6 +75,12 @@ Friend Module Helpers
         Application.DoEvents()
     End Sub
 
+    Friend Sub AddRow(f As frmMain, id As String, code As String)
+        f.txtID.Text = id
+        f.txtMilestone.Text = code
+        f.btnAdd.PerformClick()
+    End Sub
+
     Friend Function Field(app As MSProject.Application, id As Integer, sField As String) As String
         Return app.ActiveProject.Tasks(id).GetField(app.FieldNameToFieldConstant(sField))
     End Function

@@ -39,12 +39,6 @@ Public Class TraceJobTests
     Inherits MainFormFixture
 
 
-    Private Shared Sub AddRow(f As frmMain, id As String, code As String)
-        f.txtID.Text = id
-        f.txtMilestone.Text = code
-        f.btnAdd.PerformClick()
-    End Sub
-
     <Test>
     Public Sub Retrieve_ListsTasksWithEndingFieldByDateWithoutDuplicates()
         Dim f = OpenMain(OpenProject("1|A|2|||||||E1", "2|B|3|1||||||E2", "3|C|1", "4|D|2|2,3"))

@@ -110,7 +110,7 @@ Public Class MenuTests
     Public Sub List_ColumnClickSortsByTypeAndFlips()
         Dim f = OpenMain(ChainProject())
         For Each r In {"4|b", "2|a", "5|c"}
-            f.txtID.Text = r.Split("|"c)(0) : f.txtMilestone.Text = r.Split("|"c)(1) : f.btnAdd.PerformClick()
+            AddRow(f, r.Split("|"c)(0), r.Split("|"c)(1))
         Next
         Dim click = Sub(col As Integer) f.lstView.GetType().GetMethod("OnColumnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.lstView, {New ColumnClickEventArgs(col)})
         click(1)

@@ -38,7 +38,7 @@ Public Class RuleTests
         Dim f = OpenMain(app)
         f.chkAppend.Checked = True
         For Each r In {"3", "4"}
-            f.txtID.Text = r : f.txtMilestone.Text = New String(CChar(If(r = "3", "A", "B")), 130) : f.btnAdd.PerformClick()
+            AddRow(f, r, New String(CChar(If(r = "3", "A", "B")), 130))
         Next
         f.btnTraceOneWay.PerformClick()
         Assert.That(Shown.First(), [Does].StartWith("Trace field Text1 has exceeded its 255 character limit"))
