@@ -217,8 +217,8 @@ ErrHand:
     ''' <summary>
     ''' Searches only the form's top-level controls for "cbProfile". It lists each subkey under the
     ''' profiles path and selects the one matching the current profile, leaving no selection if none
-    ''' match. An empty subkey list gives UBound -1, so nothing is added. When the key is missing,
-    ''' only the current profile is listed and the working profile is saved.
+    ''' match. When the key is missing or holds no subkeys, only the current profile is listed and
+    ''' the working profile is saved.
     ''' </summary>
     Public Sub LoadProfiles(ByRef winForm As Form)
 
@@ -245,7 +245,8 @@ ErrHand:
 
 160:        If Not oRegKey Is Nothing Then
 170:            sSubKeys = oRegKey.GetSubKeyNames
-180:            If Not sSubKeys Is Nothing Then
+175:            oRegKey.Close()
+180:            If Not sSubKeys Is Nothing AndAlso sSubKeys.Length > 0 Then
 190:                For i = 0 To UBound(sSubKeys)
 200:                    .Items.Add(sSubKeys(i))
 210:                    If StrComp(sSubKeys(i), sCurrentProfile, CompareMethod.Text) = 0 Then

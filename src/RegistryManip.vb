@@ -42,7 +42,7 @@ Module RegistryManip
             profKey = profKey2.OpenSubKey(ProfileName)
             ' CreateSubKey makes the destination profile if it is missing, and the key is then
             ' reopened writable so values can be set on it.
-            appKey.CreateSubKey(ProfileName)
+            appKey.CreateSubKey(ProfileName).Close()
             destKey = appKey.OpenSubKey(ProfileName, True)
             'copy one value at a time
             For Each s As String In profKey.GetValueNames
@@ -84,6 +84,8 @@ Module RegistryManip
             destKey.Close()
         Next
         'copy over settings
+        appKey.Close()
+        profKey2.Close()
         appKey = Registry.CurrentUser.OpenSubKey("Software\OBTEREL\NetworkTrace2020\Options", True)
         profKey2 = Registry.CurrentUser.OpenSubKey(sPath & "Options")
         For Each s As String In profKey2.GetValueNames
@@ -115,6 +117,7 @@ Module RegistryManip
         appKey = Registry.CurrentUser.OpenSubKey("Software\OBTEREL\NetworkTrace2020\" & sSubFolder)
         If appKey IsNot Nothing Then
             GetRegSetting = appKey.GetValue(sSettingName)
+            appKey.Close()
             ' A missing value comes back as Nothing, which VB treats as equal to "", so a missing
             ' and an empty value both give sNotFound. For example, GetRegSetting("Options", "x",
             ' "1") returns "1" when x is absent.

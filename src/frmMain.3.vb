@@ -241,9 +241,20 @@ ArethereRecords_Err:
 
 670:    Exit Sub
 
-' Reports the error with the failing line label and calls end_prepare.
+' Reports the error with the failing line label. A failed backward trace first puts back the task
+' constraint, the released milestones and the saved filter, then calls end_prepare.
 btnTraceOneWay_Click_Err:
 680:    ShowError(Erl(), Err.Number & "-" & Err.Description, "btnTraceOneWay_Click", "frmMain", "")
+681:    If rbtnTraceBackward.Checked = True And Not LB Is Nothing Then
+682:        If chkTotalSlackTrace.Checked = True Then
+683:            objProject.ActiveProject.Tasks(CLng(LB.Text)).ConstraintDate = "NA"
+684:            objProject.ActiveProject.Tasks(CLng(LB.Text)).ConstraintType = 0 'as soon as possible
+685:            Call Restore_Milestones()
+686:        End If
+687:        objProject.SelectBeginning()
+688:        objProject.FilterApply(Name:=sCurrFilter)
+689:        objProject.Sort(Key1:="ID", Ascending1:=True, Renumber:=False)
+        End If
 690:    end_prepare()
     End Sub
 

@@ -306,7 +306,8 @@ vbErrorHandler:
     End Function
 
     ''' <summary>
-    ''' Returns False at once when oToTask's ID occurs in oFromTask's Predecessors text. Otherwise
+    ''' Returns False at once when an entry of oFromTask's Predecessors text starts with oToTask's
+    ''' whole ID, so 1 does not match 12 but does match 1FS+2d. Otherwise
     ''' it adds a test link that makes oToTask a predecessor of oFromTask, checks that the count
     ''' rose, and deletes the link under On Error Resume Next. A failed delete is therefore caught
     ''' only by the count differing from iLast. Every path that ends without an error returns False.
@@ -320,9 +321,9 @@ vbErrorHandler:
 50:     iLast = oFromTask.PredecessorTasks.Count
 
         'Check to see if a link exists where a task is it's own predecessor
-60:     If InStr(oFromTask.Predecessors, oToTask.ID) > 0 Or
-        Strings.Left(oFromTask.Predecessors, Len(Str(oToTask.ID)) + 1) = oToTask.ID & "," Or
-        Strings.Right(oFromTask.Predecessors, Len(Str(oToTask.ID)) + 1) = "," & oToTask.ID Then
+60:     If ("," & oFromTask.Predecessors & ",") Like ("*," & oToTask.ID & "[!0-9]*") Or
+        Strings.Left(oFromTask.Predecessors, Len(CStr(oToTask.ID)) + 1) = oToTask.ID & "," Or
+        Strings.Right(oFromTask.Predecessors, Len(CStr(oToTask.ID)) + 1) = "," & oToTask.ID Then
 
             'This is a self link. This means we can remove it without testing.
             'It is most likely a weeks link after a task has already begun, but might be for other reasons.

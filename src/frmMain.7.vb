@@ -104,7 +104,7 @@ Partial Public Class frmMain
 780:			.Cells.EntireColumn.AutoFit
 790:			.Range("A2").Select
 800:			strSaveAsName = objProject.ActiveProject.Path & "\" & Replace(objProject.ActiveProject.Name, ".mpp", " Redundant-links.xls")
-810:			If Directory.Exists(strSaveAsName) Then
+810:			If File.Exists(strSaveAsName) Then
 				Kill(strSaveAsName)
 			End If
 820:			.Application.ActiveWorkbook.SaveAs(strSaveAsName, 56)
@@ -115,9 +115,10 @@ Partial Public Class frmMain
 870:		xlWorkBook = Nothing
 880:		Exit Sub
 ' Erl returns the numeric label of the failing statement, which is why the statements above carry
-' labels.
+' labels. Excel is then shown, so its workbook is not left open out of sight.
 errHandler:
 890:		ShowError(Erl, Err.Number & "-" & Err.Description, "Output_To_Excel", "frmMain", "")
+900:		If Not xlWorkBook Is Nothing Then xlWorkBook.Visible = True
 	End Sub
 
 	''' <summary>

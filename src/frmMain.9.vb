@@ -143,6 +143,7 @@ errHandler:
         e.Graphics.FillRectangle(backBrush, e.Bounds)
         e.Graphics.DrawRectangle(myPen, myRect)
         e.DrawText(TextFormatFlags.VerticalCenter)
+        myPen.Dispose() : foreBrush.Dispose() : backBrush.Dispose()
     End Sub
 
     Private Sub lstView_DrawItem(sender As Object, e As DrawListViewItemEventArgs) Handles lstView.DrawItem

@@ -16,7 +16,7 @@ Public Class frmSplash
 
         sAppVersion = My.Application.Info.Version.Major & "." &
                       My.Application.Info.Version.Minor & "." &
-                      My.Application.Info.Version.Revision
+                      My.Application.Info.Version.Build
 
         lblVersion.Text = "Version " & sAppVersion
         lblCopyright.Text = "© " & Year(Now) & " OBTEREL - All Rights Reserved."

@@ -81,6 +81,10 @@ Friend Module Helpers
         f.btnAdd.PerformClick()
     End Sub
 
+    Friend Sub ClickColumn(f As frmMain, col As Integer)
+        f.lstView.GetType().GetMethod("OnColumnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.lstView, {New ColumnClickEventArgs(col)})
+    End Sub
+
     Friend Function Field(app As MSProject.Application, id As Integer, sField As String) As String
         Return app.ActiveProject.Tasks(id).GetField(app.FieldNameToFieldConstant(sField))
     End Function

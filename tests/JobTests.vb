@@ -97,6 +97,16 @@ Public Class TraceJobTests
         AddRow(f, "2", "B")
         f.btnTraceOneWay.PerformClick()
         Assert.That({1, 2, 3, 4, 5}.Select(Function(i) Field(app, i, "Text1")), [Is].EqualTo({",B,A,", ",B,A,", ",A,", ",A,", ",A,"}))
+
+        ' Sorted by code, task 3 is traced first and reaches task 2, which keeps that code when traced itself.
+        Dim app2 = ChainProject()
+        Dim g = OpenMain(app2)
+        g.chkAppend.Checked = True
+        AddRow(g, "2", "Z")
+        AddRow(g, "3", "A")
+        ClickColumn(g, 1)
+        g.btnTraceOneWay.PerformClick()
+        Assert.That({1, 2, 3}.Select(Function(i) Field(app2, i, "Text1")), [Is].EqualTo({",A,Z,", ",A,Z,", ",A,"}))
     End Sub
 
     <Test>

@@ -36,6 +36,10 @@ Public Class MenuTests
         Dim h = OpenMain(OpenProject("1|A|2", "2|B|3|1"))
         h.FullToolStripMenuItem.PerformClick()
         Assert.That(Shown, [Is].EqualTo({"No redundant links identified", "Process Complete"}))
+
+        ' Task 3's predecessor 12 holds the digit of task 1, which still has to be tested.
+        OpenMain(OpenProject({"1|A|1|3", "2|B|1", "3|C|1|12", "4|D|1|1,3"}.Concat(Enumerable.Range(5, 8).Select(Function(i) i & "|T" & i & "|1")).ToArray())).FullToolStripMenuItem.PerformClick()
+        Assert.That(ReadReport(), [Is].EqualTo({"From ID,From UID,From Name,To ID,To UID,To Name,Link Removed", "3,3,C, ,4,4,D,TRUE"}))
     End Sub
 
     <Test>
@@ -112,7 +116,7 @@ Public Class MenuTests
         For Each r In {"4|b", "2|a", "5|c"}
             AddRow(f, r.Split("|"c)(0), r.Split("|"c)(1))
         Next
-        Dim click = Sub(col As Integer) f.lstView.GetType().GetMethod("OnColumnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.lstView, {New ColumnClickEventArgs(col)})
+        Dim click = Sub(col As Integer) ClickColumn(f, col)
         click(1)
         Assert.That(Rows(f), [Is].EqualTo({"2:a", "4:b", "5:c"}))
         click(1)
