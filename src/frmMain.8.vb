@@ -34,7 +34,8 @@ Partial Public Class frmMain
 120:    ReDim alPred(objProject.ActiveProject.Tasks(endID).PredecessorTasks.Count)
         ''check trace field
 130:    If chkAppend.Checked Then
-140:        objProject.ActiveProject.Tasks(endID).SetField(lTraceFieldID, If(objProject.ActiveProject.Tasks(endID).GetField(lTraceFieldID) = "", ",", objProject.ActiveProject.Tasks(endID).GetField(lTraceFieldID)) & tagText & ",") 'std add, max 255 characters
+140:        tempString = objProject.ActiveProject.Tasks(endID).GetField(lTraceFieldID)
+145:        objProject.ActiveProject.Tasks(endID).SetField(lTraceFieldID, If(tempString = "", ",", tempString) & tagText & ",") 'std add, max 255 characters
 150:    Else
 160:        If chkTotalSlackTrace.Checked Then
 170:            Call addTotalSlack(endID, tagText)

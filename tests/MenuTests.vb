@@ -116,14 +116,13 @@ Public Class MenuTests
         For Each r In {"4|b", "2|a", "5|c"}
             AddRow(f, r.Split("|"c)(0), r.Split("|"c)(1))
         Next
-        Dim click = Sub(col As Integer) ClickColumn(f, col)
-        click(1)
+        ClickColumn(f, 1)
         Assert.That(Rows(f), [Is].EqualTo({"2:a", "4:b", "5:c"}))
-        click(1)
+        ClickColumn(f, 1)
         Assert.That(Rows(f), [Is].EqualTo({"5:c", "4:b", "2:a"}))
-        click(2)
+        ClickColumn(f, 2)
         Assert.That(Rows(f), [Is].EqualTo({"5:c", "2:a", "4:b"}))
-        click(0)
+        ClickColumn(f, 0)
         Assert.That(Rows(f), [Is].EqualTo({"2:a", "4:b", "5:c"}))
     End Sub
 
