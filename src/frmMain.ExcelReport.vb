@@ -45,36 +45,34 @@ Partial Public Class frmMain
 300:				Col = "G"
 310:			End If
 320:			.Columns("A:" & Col).Select
-330:			With .Selection.Borders(7)
-340:				.LineStyle = 1
-350:				.Weight = 2
+330:			With .Selection.Borders(xlEdgeLeft)
+340:				.LineStyle = xlContinuous
+350:				.Weight = xlThin
 360:				.ColorIndex = xlAutomatic
 370:			End With
-			' Border indexes 7, 8 and 9 are the left, top and bottom edges, and the named
-			' constants give the right edge and inside lines.
-			With .Selection.Borders(8)
-380:				.LineStyle = 1
-390:				.Weight = 2
+			With .Selection.Borders(xlEdgeTop)
+380:				.LineStyle = xlContinuous
+390:				.Weight = xlThin
 400:				.ColorIndex = xlAutomatic
 410:			End With
-			With .Selection.Borders(9)
-420:				.LineStyle = 1
-430:				.Weight = 2
+			With .Selection.Borders(xlEdgeBottom)
+420:				.LineStyle = xlContinuous
+430:				.Weight = xlThin
 440:				.ColorIndex = xlAutomatic
 450:			End With
 			With .Selection.Borders(xlEdgeRight)
-460:				.LineStyle = 1
-470:				.Weight = 2
+460:				.LineStyle = xlContinuous
+470:				.Weight = xlThin
 480:				.ColorIndex = xlAutomatic
 490:			End With
 			With .Selection.Borders(xlInsideVertical)
-500:				.LineStyle = 1
-510:				.Weight = 2
+500:				.LineStyle = xlContinuous
+510:				.Weight = xlThin
 520:				.ColorIndex = xlAutomatic
 530:			End With
 			With .Selection.Borders(xlInsideHorizontal)
-540:				.LineStyle = 1
-550:				.Weight = 2
+540:				.LineStyle = xlContinuous
+550:				.Weight = xlThin
 560:				.ColorIndex = xlAutomatic
 570:			End With
 			' Selects the header cells while skipping the spacer column D, so with RemoveLinks set
@@ -83,21 +81,21 @@ Partial Public Class frmMain
 580:			.Range("E1").Activate
 590:			With .Selection.Interior
 600:				.ColorIndex = 6
-610:				.Pattern = 1
+610:				.Pattern = xlSolid
 620:			End With
 			.Selection.Font.Bold = True
 630:			.Rows("2:2").Select
 640:			.ActiveWindow.FreezePanes = True
 650:			For intRowCount = 1 To ixlCount
 660:				Call StatBar("Writing to Excel row " & intRowCount & " of " & ixlCount)
-670:				.Cells(intRowCount + 1, 1).Value = xlArray(intRowCount, 0)
-680:				.Cells(intRowCount + 1, 2).Value = xlArray(intRowCount, 1)
-690:				.Cells(intRowCount + 1, 3).Value = xlArray(intRowCount, 2)
+670:				.Cells(intRowCount + 1, 1).Value = xlArray(intRowCount, ixlFromID)
+680:				.Cells(intRowCount + 1, 2).Value = xlArray(intRowCount, ixlFromUID)
+690:				.Cells(intRowCount + 1, 3).Value = xlArray(intRowCount, ixlFromName)
 700:				.Cells(intRowCount + 1, 4).Value = " "
-710:				.Cells(intRowCount + 1, 5).Value = xlArray(intRowCount, 3)
-720:				.Cells(intRowCount + 1, 6).Value = xlArray(intRowCount, 4)
-730:				.Cells(intRowCount + 1, 7).Value = xlArray(intRowCount, 5)
-740:				If WorkingProfile.RemoveLinks Then .Cells(intRowCount + 1, 8).Value = xlArray(intRowCount, 6)
+710:				.Cells(intRowCount + 1, 5).Value = xlArray(intRowCount, ixlToID)
+720:				.Cells(intRowCount + 1, 6).Value = xlArray(intRowCount, ixlToUID)
+730:				.Cells(intRowCount + 1, 7).Value = xlArray(intRowCount, ixlToName)
+740:				If WorkingProfile.RemoveLinks Then .Cells(intRowCount + 1, 8).Value = xlArray(intRowCount, ixlDeleted)
 750:			Next intRowCount
 760:			.Cells.Select
 770:			.Selection.Sort(Key1:=.Range("A2"), Order1:=1, Key2:=.Range("E2"), Order2:=1, Header:=1, OrderCustom:=1, MatchCase:=False, Orientation:=1, DataOption1:=0, DataOption2:=0)

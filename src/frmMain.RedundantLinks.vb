@@ -141,7 +141,7 @@ vbErrorHandler:
 140:    ixlCount = 0
 150:    iStartingTaskCount = objProject.ActiveProject.Tasks.Count
 
-160:    ReDim xlArray(10000, 6)
+160:    ReDim xlArray(10000, ixlCols)
 
 170:    For Each objTask In objProject.ActiveProject.Tasks
 180:        i = i + 1
@@ -167,13 +167,13 @@ vbErrorHandler:
 
 360:                                    ixlCount = ixlCount + 1
 
-370:                                    xlArray(ixlCount, 0) = objPred1.ID
-380:                                    xlArray(ixlCount, 1) = objPred1.UniqueID
-390:                                    xlArray(ixlCount, 2) = objPred1.Name
-400:                                    xlArray(ixlCount, 3) = objTask.ID
-410:                                    xlArray(ixlCount, 4) = objTask.UniqueID
-420:                                    xlArray(ixlCount, 5) = objTask.Name
-430:                                    If WorkingProfile.RemoveLinks Then xlArray(ixlCount, 6) = RemoveLink(objPred1, objTask)
+370:                                    xlArray(ixlCount, ixlFromID) = objPred1.ID
+380:                                    xlArray(ixlCount, ixlFromUID) = objPred1.UniqueID
+390:                                    xlArray(ixlCount, ixlFromName) = objPred1.Name
+400:                                    xlArray(ixlCount, ixlToID) = objTask.ID
+410:                                    xlArray(ixlCount, ixlToUID) = objTask.UniqueID
+420:                                    xlArray(ixlCount, ixlToName) = objTask.Name
+430:                                    If WorkingProfile.RemoveLinks Then xlArray(ixlCount, ixlDeleted) = RemoveLink(objPred1, objTask)
 
 440:                                    If bLimited AndAlso ixlCount = iRLRCountThresh Then GoTo Done
 450:                                    Exit For

@@ -100,7 +100,7 @@ Partial Public Class frmMain
     Dim iRLRCountThresh As Integer          'Stores Number of Redundant links to the same successor
 #Enable Warning IDE1006 ' Naming Styles
                                             'We will just use leftmost, rightmost, top and bottom and a center for last column.
-    Private Const xlEdgeleft As Integer = 7
+    Private Const xlEdgeLeft As Integer = 7
     ''' <summary>
     ''' These values match Excel's own constants (xlThin 2, xlContinuous 1, xlAutomatic -4105), so
     ''' they can be passed to a range's border properties as they are.
@@ -111,7 +111,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Excel numbers its border sides from 7 to 12: left, top, bottom, right, inside vertical and
-    ''' inside horizontal. A loop from xlEdgeleft to xlInsideHorizontal therefore visits all six
+    ''' inside horizontal. A loop from xlEdgeLeft to xlInsideHorizontal therefore visits all six
     ''' sides of a range.
     ''' </summary>
     Private Const xlEdgeTop As Integer = 8
