@@ -166,17 +166,17 @@ ArethereRecords_Err:
 110:    Else
 
 130:        objProject.CustomFieldSetFormula(FieldID:=lTraceFieldID, Formula:="""""")
-140:        objProject.CustomFieldProperties(FieldID:=lTraceFieldID, Attribute:=1, SummaryCalc:=xlInsideVertical, GraphicalIndicators:=False, Required:=False)
-150:        objProject.CustomFieldProperties(FieldID:=lTraceFieldID, Attribute:=0, SummaryCalc:=xlEdgeRight, GraphicalIndicators:=False, Required:=False)
+140:        objProject.CustomFieldProperties(FieldID:=lTraceFieldID, Attribute:=1, SummaryCalc:=11, GraphicalIndicators:=False, Required:=False)
+150:        objProject.CustomFieldProperties(FieldID:=lTraceFieldID, Attribute:=0, SummaryCalc:=10, GraphicalIndicators:=False, Required:=False)
 
 160:        If chkTotalSlackTrace.Checked = True Then
 170:            objProject.CustomFieldSetFormula(FieldID:=lDurationFieldID, Formula:="""""")
-180:            objProject.CustomFieldProperties(FieldID:=lDurationFieldID, Attribute:=1, SummaryCalc:=xlInsideVertical, GraphicalIndicators:=False, Required:=False)
-190:            objProject.CustomFieldProperties(FieldID:=lDurationFieldID, Attribute:=0, SummaryCalc:=xlEdgeRight, GraphicalIndicators:=False, Required:=False)
+180:            objProject.CustomFieldProperties(FieldID:=lDurationFieldID, Attribute:=1, SummaryCalc:=11, GraphicalIndicators:=False, Required:=False)
+190:            objProject.CustomFieldProperties(FieldID:=lDurationFieldID, Attribute:=0, SummaryCalc:=10, GraphicalIndicators:=False, Required:=False)
 
 200:            objProject.CustomFieldSetFormula(FieldID:=lSecondaryFieldID, Formula:="""""")
-210:            objProject.CustomFieldProperties(FieldID:=lSecondaryFieldID, Attribute:=1, SummaryCalc:=xlInsideVertical, GraphicalIndicators:=False, Required:=False)
-220:            objProject.CustomFieldProperties(FieldID:=lSecondaryFieldID, Attribute:=0, SummaryCalc:=xlEdgeRight, GraphicalIndicators:=False, Required:=False)
+210:            objProject.CustomFieldProperties(FieldID:=lSecondaryFieldID, Attribute:=1, SummaryCalc:=11, GraphicalIndicators:=False, Required:=False)
+220:            objProject.CustomFieldProperties(FieldID:=lSecondaryFieldID, Attribute:=0, SummaryCalc:=10, GraphicalIndicators:=False, Required:=False)
 230:        End If
 
 240:        bStopTrace = False 'force this to false

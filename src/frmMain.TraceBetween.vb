@@ -85,8 +85,8 @@ Partial Public Class frmMain
 
 240:    objProject.CustomFieldSetFormula(FieldID:=lTraceFieldID, Formula:="""""")
 
-250:    objProject.CustomFieldProperties(FieldID:=lTraceFieldID, Attribute:=1, SummaryCalc:=xlInsideVertical, GraphicalIndicators:=False, Required:=False)
-260:    objProject.CustomFieldProperties(FieldID:=lTraceFieldID, Attribute:=0, SummaryCalc:=xlEdgeRight, GraphicalIndicators:=False, Required:=False)
+250:    objProject.CustomFieldProperties(FieldID:=lTraceFieldID, Attribute:=1, SummaryCalc:=11, GraphicalIndicators:=False, Required:=False)
+260:    objProject.CustomFieldProperties(FieldID:=lTraceFieldID, Attribute:=0, SummaryCalc:=10, GraphicalIndicators:=False, Required:=False)
 
 270:    objTask.SetField(lTraceFieldID, sTrace)
 280:    objTask2.SetField(lTraceFieldID, sTrace)
@@ -169,7 +169,7 @@ ErrHandler:
 60:     Else
             'Verify trace field definion
 70:         lTraceFieldID = objProject.FieldNameToFieldConstant(sTraceField, 0)
-80:         objProject.CustomFieldProperties(FieldID:=lTraceFieldID, Attribute:=0, SummaryCalc:=xlEdgeRight, GraphicalIndicators:=False, Required:=False)
+80:         objProject.CustomFieldProperties(FieldID:=lTraceFieldID, Attribute:=0, SummaryCalc:=10, GraphicalIndicators:=False, Required:=False)
 
 90:         Verify_Trace_Field = True
 100:    End If
