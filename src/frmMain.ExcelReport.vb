@@ -18,14 +18,14 @@ Partial Public Class frmMain
 	''' </summary>
 	Public Sub Output_To_Excel()
 10:		On Error GoTo errHandler
-20:		Dim xlWorkBook As Object
+20:		Dim xlApp As Object
 30:		Dim intRowCount As Integer
 40:		Dim strSaveAsName As String
 50:		Dim col As String
 110:		Call StatBar("Opening Excel Interface")
-120:		xlWorkBook = CreateObject("Excel.Application")
+120:		xlApp = CreateObject("Excel.Application")
 
-140:		With xlWorkBook
+140:		With xlApp
 			' set up the headings on row (1) of the spreadsheet
 150:			Call StatBar("Creating redundant Links Report")
 160:			.Workbooks.Add()
@@ -110,13 +110,13 @@ Partial Public Class frmMain
 840:			.DisplayAlerts = True
 850:		End With
 860:		Call StatBar("")
-870:		xlWorkBook = Nothing
+870:		xlApp = Nothing
 880:		Exit Sub
 ' Erl returns the numeric label of the failing statement, which is why the statements above carry
 ' labels. Excel is then shown, so its workbook is not left open out of sight.
 errHandler:
 890:		ShowError(Erl, Err.Number & "-" & Err.Description, "Output_To_Excel", "frmMain", "")
-900:		If Not xlWorkBook Is Nothing Then xlWorkBook.Visible = True
+900:		If Not xlApp Is Nothing Then xlApp.Visible = True
 	End Sub
 
 	''' <summary>

@@ -46,7 +46,7 @@ Partial Public Class frmMain
 
 20:     Dim objTask As Object
 30:     Dim objTask2 As Object
-40:     Dim objLink As Object
+40:     Dim objPredTask As Object
 
 100:    Dim sTrace As String = "Trace"
 
@@ -61,7 +61,6 @@ Partial Public Class frmMain
 
         ' It is reallocated to 10000 slots on every pass and filled from index 1 by iTaskCntr.
         ' More new tasks than that in one pass raises an index error, which goes to ErrHandler.
-        ' The loop variable that reads from PredecessorTasks holds task objects, not link objects.
         Dim iNewActivities() As Object       'tasks found in this pass
 
         'Clear CF
@@ -106,16 +105,16 @@ Partial Public Class frmMain
 330:        For i = 1 To iActivities
 340:            StatBar("Processing " & i & " of " & iActivities)
 
-350:            For Each objLink In objProject.ActiveProject.Tasks(iActivitiesFrom(i)).PredecessorTasks
+350:            For Each objPredTask In objProject.ActiveProject.Tasks(iActivitiesFrom(i)).PredecessorTasks
                     'activites we want to look into...
                     'Checking
                     'Trace field at the beginning of the network
                     'or the activity at the end of the trace from the Start activity.
-360:                If objLink.GetField(lTraceFieldID) <> sTrace Then
-370:                    If CheckCR(objTask, objLink) Then
-380:                        objLink.SetField(lTraceFieldID, sTrace)
+360:                If objPredTask.GetField(lTraceFieldID) <> sTrace Then
+370:                    If CheckCR(objTask, objPredTask) Then
+380:                        objPredTask.SetField(lTraceFieldID, sTrace)
 390:                        iTaskCntr = iTaskCntr + 1
-400:                        iNewActivities(iTaskCntr) = objLink.ID
+400:                        iNewActivities(iTaskCntr) = objPredTask.ID
 410:                    End If
 420:                End If
 430:            Next
