@@ -85,7 +85,7 @@ Partial Public Class frmMain
             'call the function that will update the ListView
 400:        Call updateListView(task1)
 
-410:        lblCount.Text = CStr(lstView.Items.Count) & " items to " & lblDirection.Text   'number of items shown on ListView
+410:        lblCount.Text = lstView.Items.Count & " items to " & lblDirection.Text   'number of items shown on ListView
         End If
 
         'This will get rid of extra filters showing all tasks and re-apply original filter
@@ -189,7 +189,7 @@ ArethereRecords_Err:
 280:            txtEndID.Enabled = False
 290:            i = 1
 300:            For Each LB In lstView.Items
-310:                StatBar("Trace forward Item " & CStr(i) & " of " & CStr(lstView.Items.Count))
+310:                StatBar("Trace forward Item " & i & " of " & lstView.Items.Count)
 320:                TraceForward(CInt(LB.Text), LB.SubItems(1).Text, i, lstView.Items.Count)
 330:                i += 1 'increment record counter
 340:                If bStopTrace = True Then Exit For
@@ -207,7 +207,7 @@ ArethereRecords_Err:
 420:            If chkTotalSlackTrace.Checked = True Then Call Release_Milestone()
 
 430:            For Each LB In lstView.Items
-440:                StatBar("Trace back Item " & CStr(i) & " of " & CStr(lstView.Items.Count))
+440:                StatBar("Trace back Item " & i & " of " & lstView.Items.Count)
 450:                If chkTotalSlackTrace.Checked = True Then
 460:                    objProject.ActiveProject.Tasks(CLng(LB.Text)).ConstraintDate = objProject.ActiveProject.Tasks(CLng(LB.Text)).GetField(lTargetDateID)
 470:                    objProject.ActiveProject.Tasks(CLng(LB.Text)).ConstraintType = 7 'finish no later than

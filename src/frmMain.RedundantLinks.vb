@@ -82,7 +82,7 @@ Partial Public Class frmMain
 340:    Exit Sub
 ' An error reaching here after Clear leaves only the rows added before it on screen.
 vbErrorHandler:
-350:    Call ShowError(Erl, CStr(Err.Number) & "-" & Err.Description, "updateListView", "frmMain", "")
+350:    Call ShowError(Erl, Err.Number & "-" & Err.Description, "updateListView", "frmMain", "")
 
     End Sub
 
@@ -145,7 +145,7 @@ vbErrorHandler:
 
 170:    For Each objTask In objProject.ActiveProject.Tasks
 180:        i = i + 1
-190:        Call StatBar("Evaluating " & CStr(i) & " of " & CStr(iStartingTaskCount))
+190:        Call StatBar("Evaluating " & i & " of " & iStartingTaskCount)
 
 200:        If Not objTask Is Nothing Then
 210:            If Not IsDate(objTask.ActualStart) Then
@@ -160,7 +160,7 @@ vbErrorHandler:
 300:                        For Each objPred2 In objTask.PredecessorTasks
 310:                            l = l + 1
 320:                            If bLimited AndAlso l > iRLRPredThresh Then Exit For
-330:                            Call StatBar("Evaluating " & CStr(i) & " of " & CStr(iStartingTaskCount) & " (" & CStr(k) & ":" & CStr(j) & "," & CStr(l) & ":" & CStr(j) & ")")
+330:                            Call StatBar("Evaluating " & i & " of " & iStartingTaskCount & " (" & k & ":" & j & "," & l & ":" & j & ")")
 
 340:                            If objPred1.UniqueID <> objPred2.UniqueID Then
 350:                                If CheckCR(objPred1, objPred2) Then
@@ -202,7 +202,7 @@ Done:
 
 ' On an error nothing is exported and end_prepare still runs, but the status bar is not cleared.
 vbErrorHandler:
-630:    Call ShowError(Erl, CStr(Err.Number) & "-" & Err.Description, "RedundantLinkReport", "frmMain", "")
+630:    Call ShowError(Erl, Err.Number & "-" & Err.Description, "RedundantLinkReport", "frmMain", "")
 640:    Call end_prepare()
 
     End Sub
@@ -275,7 +275,7 @@ Deleted:
 410:        RemoveLink = False
 
 420:        oToTask.TaskDependencies.Add(
-                oFromTask, CInt(iLinkType), sLag
+                oFromTask, iLinkType, sLag
                 )
 430:        objProject.CalculateProject()
 
@@ -301,7 +301,7 @@ Deleted:
 
 ' Any runtime error leaves the result at its default of False.
 vbErrorHandler:
-570:    Call ShowError(Erl, CStr(Err.Number) & "-" & Err.Description & " (" & oFromTask.ID & ":" & oToTask.ID & ")", "RedundantLinkReport", "frmMain", "")
+570:    Call ShowError(Erl, Err.Number & "-" & Err.Description & " (" & oFromTask.ID & ":" & oToTask.ID & ")", "RedundantLinkReport", "frmMain", "")
 
     End Function
 
