@@ -2,16 +2,8 @@
 ' requires a shared ending-field name to be set, then requires a Gantt view. It then converts that
 ' name to a Project field constant and passes both to GetFieldValues. Each step exits with a
 ' message when its check fails, so later steps never run on bad state.
-#Region "Imported Namespaces"
-#End Region
-
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
-
-#Region "Private Member Variables"
-    'Adds the column sort feature to the ListView  
-
-#End Region
 
     ''' <summary>
     ''' InitializeComponent runs first so that every control exists before anything else in the form
@@ -19,6 +11,7 @@ Partial Public Class frmMain
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        'Adds the column sort feature to the ListView
         lvwColSorter = New ListViewColumnSorter
     End Sub
 
