@@ -321,9 +321,7 @@ vbErrorHandler:
 50:     iLast = oFromTask.PredecessorTasks.Count
 
         'Check to see if a link exists where a task is it's own predecessor
-60:     If ("," & oFromTask.Predecessors & ",") Like ("*," & oToTask.ID & "[!0-9]*") Or
-        Strings.Left(oFromTask.Predecessors, Len(CStr(oToTask.ID)) + 1) = oToTask.ID & "," Or
-        Strings.Right(oFromTask.Predecessors, Len(CStr(oToTask.ID)) + 1) = "," & oToTask.ID Then
+60:     If ("," & oFromTask.Predecessors & ",") Like ("*," & oToTask.ID & "[!0-9]*") Then
 
             'This is a self link. This means we can remove it without testing.
             'It is most likely a weeks link after a task has already begun, but might be for other reasons.
